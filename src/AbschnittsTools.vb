@@ -94,6 +94,35 @@ Public Class AbschnittsTools
         End Try
     End Sub
 
+    Private Sub Anfuegen(sender As Object, e As RibbonControlEventArgs)
+        Try
+            Dim act_doc As Word.Document = Get_ActivesDokument()
+            Dim btn As RibbonButton = TryCast(sender, RibbonButton)
+
+            If act_doc IsNot Nothing Then
+                Dim neu_doc As Word.Document = Nothing
+                Select Case btn.Name
+                    Case "btn_AnfuegenNeu"
+                        neu_doc = _app.Documents.Add()
+                    Case "btn_AnfuegenVorhanden"
+                        Using dlg As New OpenFileDialog With {.Title = "Dokument zum Anfügen auswählen ..."}
+                            If dlg.ShowDialog() = DialogResult.OK Then neu_doc = _app.Documents.Open(dlg.FileName)
+                        End Using
+                End Select
+
+                ' Cancelling the file dialog leaves neu_doc empty, and nothing is appended.
+                If neu_doc IsNot Nothing Then
+                    Append_Dokument(act_doc, neu_doc)
+                    neu_doc.Close(Word.WdSaveOptions.wdDoNotSaveChanges)
+                End If
+            Else
+                MsgBox("Es ist kein Dokument aktiv!", MsgBoxStyle.Information, "Dokument anfügen...")
+            End If
+        Catch ex As Exception
+            _eh.DoFehlerbehandlung(ex, True)
+        End Try
+    End Sub
+
     Private Sub btn_Info_Click(sender As Object, e As RibbonControlEventArgs) Handles btn_Info.Click
         Try
             Dim frm As New frm_Info
@@ -385,6 +414,29 @@ Public Class AbschnittsTools
         Finally
             _mh.Kill_Meldung()
         End Try
+    End Sub
+
+    Private Sub Change_Felder_Seitennummerierung(sec As Word.Section, alt As String, neu As String)
+        ' The section's text and all its headers and footers. A field's type is the first word of
+        ' its code, compared without regard to case.
+        Dim ranges As New List(Of Word.Range) From {sec.Range}
+        For Each kf In {sec.Headers, sec.Footers}
+            For Each hf As Word.HeaderFooter In kf
+                ranges.Add(hf.Range)
+            Next
+        Next
+
+        For Each rng In ranges
+            Dim flds = rng.Fields
+            ' Backwards, so a changed code does not move the fields still to come.
+            For i = flds.Count To 1 Step -1
+                Dim code As String = flds(i).Code.Text.Trim
+                If code.Split(" "c)(0).Equals(alt, StringComparison.OrdinalIgnoreCase) Then
+                    flds(i).Code.Text = " " & neu & code.Substring(alt.Length) & " "
+                    flds(i).Update()
+                End If
+            Next
+        Next
     End Sub
 
     Public Sub Clear_Zwischenablage()
