@@ -33,6 +33,7 @@ Partial Class frm_Mldg
         Me.txt_Meldung.Name = "txt_Meldung"
         Me.txt_Meldung.ReadOnly = True
         Me.txt_Meldung.TabIndex = 0
+        Me.txt_Meldung.TabStop = False
         '
         'frm_Mldg
         '
