@@ -54,9 +54,7 @@ Public Class AbschnittsTools
 
     Private Sub btn_Drucken_Click(sender As Object, e As RibbonControlEventArgs) Handles btn_AktuelleSeiteDrucken.Click, btn_AbschnittDrucken.Click
         Dim akt_seite As Integer
-        ' Byte holds at most 255. With more sections the assignment below fails and the error goes
-        ' to the catch block.
-        Dim akt_abschnitt As Byte
+        Dim akt_abschnitt As Integer
         Try
             Dim act_doc As Word.Document = Get_ActivesDokument()
             Dim btn As RibbonButton = TryCast(sender, RibbonButton)
@@ -135,7 +133,7 @@ Public Class AbschnittsTools
     Private Sub Delete_Abschnitt(sec As Word.Section)
 
         Dim doc As Word.Document
-        Dim act_abschnitt As Byte
+        Dim act_abschnitt As Integer
 
         Try
 
@@ -145,7 +143,6 @@ Public Class AbschnittsTools
             ' turns it back on, even after an error.
             _app.ScreenUpdating = False
             doc = sec.Parent
-            ' Same 255 limit as the print handler, because the count is stored in a Byte.
             act_abschnitt = doc.Sections.Count
             If sec.Index = 1 Then
                 sec.Range.Delete()

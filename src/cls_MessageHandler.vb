@@ -24,9 +24,10 @@ Public Class cls_MessageHandler
                  Optional ByVal Default_msgResult As Integer = 1) As Byte
 
         Try
-            Dim frm = New frm_MsgBox(Frage, msgResult1, msgResult2, msgResult3, Default_msgResult)
-            frm.ShowDialog()
-            Get_msgResult_Nr = frm.msgResult
+            Using frm = New frm_MsgBox(Frage, msgResult1, msgResult2, msgResult3, Default_msgResult)
+                frm.ShowDialog()
+                Get_msgResult_Nr = frm.msgResult
+            End Using
         Catch ex As Exception
             _eh.DoFehlerbehandlung(ex, True)
         End Try
@@ -56,13 +57,14 @@ Public Class cls_MessageHandler
 
     End Sub
     ''' <summary>
-    ''' Reuses one notice form. The first call opens it, and later calls only replace its text.
+    ''' Reuses one notice form. The first call opens it, and later calls only replace its text,
+    ''' until the user closes it.
     ''' </summary>
     Public Sub Show_ProzessMeldung(ByVal strMeldung As String,
                          Optional ByVal strTitel As String = "Einen Moment Geduld bitte!")
 
         Try
-            If _frm Is Nothing Then
+            If _frm Is Nothing OrElse _frm.IsDisposed Then
                 _frm = New frm_Mldg
                 _frm.txt_Meldung.Text = strMeldung
                 _frm.Show()

@@ -45,11 +45,11 @@ Public Class frm_MsgBox
 
         Select Case Default_msgResult
             Case 1
-                btn_1.Focus()
+                Me.ActiveControl = btn_1
             Case 2
-                btn_2.Focus()
+                Me.ActiveControl = btn_2
             Case 3
-                btn_3.Focus()
+                Me.ActiveControl = btn_3
         End Select
 
     End Sub

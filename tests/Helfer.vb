@@ -37,7 +37,7 @@ Module Helfer
     ''' <summary>Runs the action and answers each modal dialog it opens, in turn: "Eingabe|Knopf"
     ''' types Eingabe into the dialog's input box and clicks the button with that caption; a dialog
     ''' beyond them is closed. Returns,
-    ''' for each dialog, its title, message and the texts of its visible controls.</summary>
+    ''' for each dialog, its title, message, the texts of its visible controls and the focused one.</summary>
     Function Antworte(aktion As Action, ParamArray klicks As String()) As List(Of String)
         Dim gesagt As New List(Of String), erledigt As New HashSet(Of Form)
         Dim t As New Timer With {.Interval = 100}
@@ -46,7 +46,7 @@ Module Helfer
                                If f Is Nothing Then Return
                                erledigt.Add(f)
                                Dim msg = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                               gesagt.Add(f.Text & vbLf & If(msg?.GetValue(f), "") & vbLf & String.Join(vbLf, Texte(f)))
+                               gesagt.Add(f.Text & vbLf & If(msg?.GetValue(f), "") & vbLf & String.Join(vbLf, Texte(f)) & vbLf & "Fokus: " & f.ActiveControl?.Text)
                                If gesagt.Count > klicks.Length Then f.Close() : Return
                                Dim k = klicks(gesagt.Count - 1).Split("|"c)
                                If k.Length = 2 Then Alle(f).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = k(0)

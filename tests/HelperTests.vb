@@ -44,9 +44,10 @@ Public Class HelperTests
     <Theory>
     <InlineData("Eins", 1)>
     <InlineData("Drei", 3)>
-    Sub MsgResult_LeererTitelVerstecktKnopf(klick As String, erwartet As Byte)
+    Sub MsgResult_LeererTitelVerstecktKnopf_StandardHatFokus(klick As String, erwartet As Byte)
         Dim nr As Byte
-        Dim gesagt = Antworte(Sub() nr = New cls_MessageHandler().Get_msgResult_Nr("Welche?", "Eins", "", "Drei"), klick).Single()
+        Dim gesagt = Antworte(Sub() nr = New cls_MessageHandler().Get_msgResult_Nr("Welche?", "Eins", "", "Drei", erwartet), klick).Single()
+        Assert.EndsWith("Fokus: " & klick, gesagt)
         Assert.Equal(erwartet, nr)
         Assert.Equal({"[Drei]", "[Eins]"}, gesagt.Split(CChar(vbLf)).Where(Function(t) t.StartsWith("[")))
         Assert.Contains("Welche?", gesagt)
