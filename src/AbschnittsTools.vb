@@ -161,7 +161,6 @@ Public Class AbschnittsTools
                 _mh.Show_ProzessMeldung("Ich lösche ...", "Einen Moment Geduld bitte!")
 
                 Dim rng As Word.Range = sec.Range
-                rng = sec.Range
                 rng.Delete()
             Else
                 Apply_Eigenschaften(doc.Sections(sec.Index - 1), sec)
@@ -283,18 +282,15 @@ Public Class AbschnittsTools
                 Case 3
                     index = Word.WdHeaderFooterIndex.wdHeaderFooterEvenPages
             End Select
-            With sec_2.Headers(index).PageNumbers
-                Dim p As Word.PageNumbers = sec_1.Headers(index).PageNumbers
-                p = sec_1.Headers(index).PageNumbers
+            Dim p As Word.PageNumbers = sec_1.Headers(index).PageNumbers
 
-                With sec_2.Headers(index).PageNumbers
-                    .NumberStyle = p.NumberStyle
-                    .HeadingLevelForChapter = p.HeadingLevelForChapter
-                    .IncludeChapterNumber = p.IncludeChapterNumber
-                    .ChapterPageSeparator = p.ChapterPageSeparator
-                    .RestartNumberingAtSection = p.RestartNumberingAtSection
-                    .StartingNumber = p.StartingNumber
-                End With
+            With sec_2.Headers(index).PageNumbers
+                .NumberStyle = p.NumberStyle
+                .HeadingLevelForChapter = p.HeadingLevelForChapter
+                .IncludeChapterNumber = p.IncludeChapterNumber
+                .ChapterPageSeparator = p.ChapterPageSeparator
+                .RestartNumberingAtSection = p.RestartNumberingAtSection
+                .StartingNumber = p.StartingNumber
             End With
 
         Next

@@ -51,7 +51,6 @@ Public Class cls_ErrorHandler
         Dim ie As Exception = Nothing
         Dim msg As String = ""
         Dim AnzeigeMsg As String = ""
-        Dim tmp As String = ex.Message
         Dim Modul As String
         ' TargetSite can be Nothing, so "-" keeps the report readable.
         If ex.TargetSite IsNot Nothing Then
