@@ -6,14 +6,14 @@ Imports Microsoft.Office.Interop
 
 ''' <summary>
 ''' Ribbon handlers for deleting, printing and appending sections. The fields are only set in
-''' Ribbon1_Load, so every handler depends on Load having run first.
+''' AbschnittsTools_Load, so every handler depends on Load having run first.
 ''' </summary>
 Public Class AbschnittsTools
     Private _app As Word.Application
     Private _eh As cls_ErrorHandler
     Private _mh As cls_MessageHandler
 
-    Private Sub Ribbon1_Load(sender As Object, e As RibbonUIEventArgs) Handles MyBase.Load
+    Private Sub AbschnittsTools_Load(sender As Object, e As RibbonUIEventArgs) Handles MyBase.Load
         _app = Globals.ThisAddIn.Application
         _eh = New cls_ErrorHandler
         _mh = New cls_MessageHandler
@@ -133,7 +133,7 @@ Public Class AbschnittsTools
     Private Sub Delete_Abschnitt(sec As Word.Section)
 
         Dim doc As Word.Document
-        Dim act_abschnitt As Integer
+        Dim anz_abschnitte As Integer
 
         Try
 
@@ -143,10 +143,10 @@ Public Class AbschnittsTools
             ' turns it back on, even after an error.
             _app.ScreenUpdating = False
             doc = sec.Parent
-            act_abschnitt = doc.Sections.Count
+            anz_abschnitte = doc.Sections.Count
             If sec.Index = 1 Then
                 sec.Range.Delete()
-            ElseIf sec.Index < act_abschnitt Then
+            ElseIf sec.Index < anz_abschnitte Then
 
                 _mh.Show_ProzessMeldung("Eventuelle Verknüpfungen der Kopf- und Fußzeilen des Folgeabsatzes zu dem zu löschenden Absatz werden aufgehoben ...", "Einen Moment Geduld bitte!")
                 ' The following section is unlinked first, so it keeps the headers and footers it

@@ -9,7 +9,7 @@ Public Class frm_Info
 
     End Sub
 
-    Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnk_Privofen.LinkClicked
+    Private Sub lnk_Privofen_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnk_Privofen.LinkClicked
         Try
             ' Starts the link text through the shell. Any failure is ignored without a message.
             System.Diagnostics.Process.Start(TryCast(sender, LinkLabel).Text)
